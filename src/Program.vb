@@ -1,7 +1,9 @@
 Module Program
     <STAThread()>
     Friend Sub Main(args As String())
+#If NET Then
         Application.SetHighDpiMode(HighDpiMode.SystemAware)
+#End If
         Application.EnableVisualStyles()
         Application.SetCompatibleTextRenderingDefault(False)
         ' ShowDialog blocks until the splash closes itself, so Form1 appears only afterwards.
