@@ -27,8 +27,11 @@ Public Class SplashForm
             .Height = 150
         }
         ' A missing asset leaves the logo empty instead of throwing. Image.FromFile keeps the file
-        ' locked while the image lives.
+        ' locked while the image lives, and disposing the picture box leaves its image alive (Mono
+        ' clears Image first), so the image is held here and disposed with it.
         If File.Exists(iconPath) Then logo.Image = Image.FromFile(iconPath)
+        Dim logoImage As Image = logo.Image
+        AddHandler logo.Disposed, Sub() logoImage?.Dispose()
         Controls.Add(logo)
 
         Dim title As New Label() With {
